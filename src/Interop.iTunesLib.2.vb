@@ -14,8 +14,8 @@ Public Interface IiTunes
 
     ''' <summary>
     ''' The DispId values are not contiguous. For example, 1610743836 is followed by 1610743838,
-    ''' and 1610743879 by 1610743881. Copy each ID exactly as declared instead of renumbering
-    ''' them in sequence.
+    ''' because a writable property's setter takes the next ID. Copy each ID exactly as declared
+    ''' instead of renumbering them in sequence.
     ''' </summary>
     <System.Runtime.InteropServices.DispId(1610743808)> _
     Sub BackTrack()
@@ -261,6 +261,9 @@ Public Interface IiTunes
     ''' </summary>
     <System.Runtime.InteropServices.DispId(1610743879)> _
     Sub PlayerButtonClicked(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.ComAliasName("iTunesLib.ITPlayerButton")> ByVal playerButton As ITPlayerButton, <System.Runtime.InteropServices.[In]()> ByVal playerButtonModifierKeys As Integer)
+
+    <System.Runtime.InteropServices.DispId(1610743880)> _
+    ReadOnly Property CanSetShuffle(<System.Runtime.InteropServices.[In](), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)> ByVal iPlaylist As Object) As Boolean
 
     ''' <summary>
     ''' The playlist goes in as a VARIANT by value, so this read-only property needs an argument
