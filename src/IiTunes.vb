@@ -8,7 +8,7 @@ Imports System.Runtime.InteropServices
 ''' registers; otherwise the cast from the COM object throws InvalidCastException.
 ''' </summary>
 <System.Runtime.InteropServices.ComImport(), _
- System.Runtime.InteropServices.TypeLibTypeAttribute(CShort(4176)), _
+ TypeLibType(TypeLibTypeFlags.FHidden Or TypeLibTypeFlags.FDual Or TypeLibTypeFlags.FDispatchable), _
  System.Runtime.InteropServices.Guid("9DD6680B-3EDC-40DB-A771-E6FE4832E34A")> _
 Public Interface IiTunes
 
